@@ -636,6 +636,7 @@ Public Class frmCDMDL
                 strMdl43Souwa &= intNum & "+"
             Else
                 sbrStatus.Text = "▲符号にモジュラス43で処理できない文字が入力されました。"
+                Exit Sub
             End If
         Next intCount
 
