@@ -8,10 +8,10 @@ set -e
 out=${1:-/tmp/cups-pdf}
 mkdir -p "$out"
 sed -i "s|^Out .*|Out $out|" /etc/cups/cups-pdf.conf
-if ! pgrep -x cupsd >/dev/null; then
+if ! lpstat -r 2>/dev/null | grep -qx "scheduler is running"; then
     cupsd -f >/tmp/cupsd.log 2>&1 &
     echo $! >/tmp/cupsd.pid
-    for i in $(seq 50); do lpstat -r 2>/dev/null | grep -q "is running" && break; sleep 0.2; done
+    for i in $(seq 50); do lpstat -r 2>/dev/null | grep -qx "scheduler is running" && break; sleep 0.2; done
 fi
 lpadmin -p PDF -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd
 lpadmin -d PDF
