@@ -4,8 +4,4 @@ Public Class frmAbout
         lblTitle.Text = My.Application.Info.Title
         lblVersion.Text = "バージョン " & My.Application.Info.Version.ToString
     End Sub
-
-    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        Me.Close()
-    End Sub
 End Class
