@@ -44,8 +44,7 @@ Public Class CalculationTests
             ' 1*2 + S(2)*3 + J(1)*4 = 12, remainder 1 -> 0.
             Assert.Equal("0", f.Calc("モジュラス11 (AIU標準)", "js1"))
             Assert.StartsWith("S->2, J->1" & vbCrLf, f.Read("lblFormula"))
-            f.Calc(Nothing, "A-1")
-            Assert.Equal("▲符号に英数字以外の文字が入力されています。", f.Status)
+            f.AssertRefused("A-1", "▲符号に英数字以外の文字が入力されています。")
         End Using
     End Sub
 
@@ -53,8 +52,7 @@ Public Class CalculationTests
         Using f As New TestForm("LANVORA_MODE")
             ' 7*2+6*3+5*4+4*5+3*6+2*7+1*2 = 106, remainder 7, 11-7 = 4.
             Assert.Equal("4", f.Calc("モジュラス11 (代理店コード)", "1234567"))
-            Assert.Equal("", f.Calc(Nothing, "123456"))
-            Assert.Equal("▲代理店コードは5桁または7桁で入力してください。", f.Status)
+            f.AssertRefused("123456", "▲代理店コードは5桁または7桁で入力してください。")
         End Using
     End Sub
 
@@ -102,13 +100,10 @@ Public Class CalculationTests
             Assert.Equal("7", f.Calc("モジュラス10 (FFM証券番号)", "123456789"))
             ' AB -> 50 51: 5051123456 gives 3+5+8+3+4+1+2+5+0+5 = 36, 10-6 = 4.
             Assert.Equal("4", f.Calc(Nothing, "ab123456"))
-            For Each c In {({"12345678A", "▲FFMの10桁の証券番号は数字を入力してください。"}),
-                           ({"1B123456", "▲FFMの9桁の証券番号の1-2桁目は英字を入力してください。"}),
-                           ({"AB12345X", "▲FFMの9桁の証券番号の3桁目以降は数字で入力してください。"}),
-                           ({"1234567", "▲FFMの証券番号は8桁または9桁で入力してください。"})}
-                Assert.Equal("", f.Calc(Nothing, c(0)))
-                Assert.Equal(c(1), f.Status)
-            Next
+            f.AssertRefused("12345678A", "▲FFMの10桁の証券番号は数字を入力してください。",
+                            "1B123456", "▲FFMの9桁の証券番号の1-2桁目は英字を入力してください。",
+                            "AB12345X", "▲FFMの9桁の証券番号の3桁目以降は数字で入力してください。",
+                            "1234567", "▲FFMの証券番号は8桁または9桁で入力してください。")
         End Using
     End Sub
 
@@ -116,10 +111,8 @@ Public Class CalculationTests
         Using f As New TestForm("LANVORA_MODE")
             ' 27+8+21+6+15+4+9+2+3 = 95, 10-5 = 5.
             Assert.Equal("5", f.Calc("モジュラス10 (募集人ID)", "123456789"))
-            f.Calc(Nothing, "12345678")
-            Assert.Equal("▲募集人IDは9桁の数字を入力してください。", f.Status)
-            f.Calc(Nothing, "12345678A")
-            Assert.Equal("▲募集人IDは数字を入力してください。", f.Status)
+            f.AssertRefused("12345678", "▲募集人IDは9桁の数字を入力してください。",
+                            "12345678A", "▲募集人IDは数字を入力してください。")
         End Using
     End Sub
 
@@ -128,13 +121,10 @@ Public Class CalculationTests
             ' Y=25: 1*2+1*3+1*2+1*3+1*2+25*3 = 87, remainder 12, 25-12 = 13, last digit 3.
             Assert.Equal("3", f.Calc("団体ID", "y11111"))
             Assert.Equal("団体IDは「Y111113」です。", f.Status)
-            For Each c In {({"11111", "▲団体IDは6桁で入力してください。"}),
-                           ({"1A1111", "▲団体IDに使用できない英字・数字が入力されました。(2)"}),
-                           ({"111111", "▲団体IDは6桁のすべてに同じ文字・数字を指定することはできません。"}),
-                           ({"1B1111", "▲団体IDに使用できない英字・数字が入力されました。(1)"})}
-                Assert.Equal("", f.Calc(Nothing, c(0)))
-                Assert.Equal(c(1), f.Status)
-            Next
+            f.AssertRefused("11111", "▲団体IDは6桁で入力してください。",
+                            "1A1111", "▲団体IDに使用できない英字・数字が入力されました。(2)",
+                            "111111", "▲団体IDは6桁のすべてに同じ文字・数字を指定することはできません。",
+                            "1B1111", "▲団体IDに使用できない英字・数字が入力されました。(1)")
         End Using
     End Sub
 
@@ -143,11 +133,8 @@ Public Class CalculationTests
             ' 1*3+1*2+1*3+1*2+1*3+25*2 = 63, (63+2)*2 = 130, remainder 5, 25-5 = 20, last digit 0.
             Assert.Equal("0", f.Calc("団体ID+データID", "Y11111002"))
             Assert.Equal("データIDは「0020」です。", f.Status)
-            For Each c In {({"Y1111100A", "▲データID(下3桁)には数字以外指定できません。"}),
-                           ({"Y11111000", "▲データID(下3桁)に使用できない数字が入力されました。"})}
-                Assert.Equal("", f.Calc(Nothing, c(0)))
-                Assert.Equal(c(1), f.Status)
-            Next
+            f.AssertRefused("Y1111100A", "▲データID(下3桁)には数字以外指定できません。",
+                            "Y11111000", "▲データID(下3桁)に使用できない数字が入力されました。")
         End Using
     End Sub
 
@@ -156,12 +143,9 @@ Public Class CalculationTests
             ' A=16: 16+1+2+16 = 35, remainder 3, 16-3 = 13 -> "/".
             Assert.Equal("/", f.Calc("モジュラス16", "a12a"))
             Assert.Equal("NW-7は「A12/A」です。", f.Status)
-            For Each c In {({"123A", "▲モジュラス16の符号にはスタートコード(A/B/C/D)を含めて入力してください。"}),
-                           ({"A123", "▲モジュラス16の符号にはストップコード(A/B/C/D)を含めて入力してください。"}),
-                           ({"A1*A", "▲符号にモジュラス16で処理できない文字が入力されています。"})}
-                Assert.Equal("", f.Calc(Nothing, c(0)))
-                Assert.Equal(c(1), f.Status)
-            Next
+            f.AssertRefused("123A", "▲モジュラス16の符号にはスタートコード(A/B/C/D)を含めて入力してください。",
+                            "A123", "▲モジュラス16の符号にはストップコード(A/B/C/D)を含めて入力してください。",
+                            "A1*A", "▲符号にモジュラス16で処理できない文字が入力されています。")
         End Using
     End Sub
 
@@ -170,8 +154,7 @@ Public Class CalculationTests
             ' C12+O24+D13+E14+3+9 = 75, remainder 32 -> W.
             Assert.Equal("W", f.Calc("モジュラス43", "CODE39"))
             Assert.Equal("CODE39は「*CODE39W*」です。", f.Status)
-            f.Calc(Nothing, "*AB")
-            Assert.Equal("▲符号にはスタートコード、ストップコードは除いて入力してください。", f.Status)
+            f.AssertRefused("*AB", "▲符号にはスタートコード、ストップコードは除いて入力してください。")
         End Using
     End Sub
 
@@ -191,8 +174,7 @@ Public Class CalculationTests
             ' 1000 = 7*142 + 6: 7DR 6, 7DSR 1.
             Assert.Equal("1", f.Calc("セブン・チェック", "1000"))
             Assert.Equal("6", f.Read("lblResult"))
-            f.Calc(Nothing, "10a")
-            Assert.Equal("▲符号に数字以外の文字が入力されました。", f.Status)
+            f.AssertRefused("10a", "▲符号に数字以外の文字が入力されました。")
         End Using
     End Sub
 
@@ -210,10 +192,8 @@ Public Class CalculationTests
             Assert.Equal("5", f.Calc("マイナンバー(個人番号)", "10000000000"))
             ' Remainder 0 gives 0.
             Assert.Equal("0", f.Calc(Nothing, "00000000000"))
-            f.Calc(Nothing, "1234567890")
-            Assert.Equal("▲個人番号は11桁で入力してください(末尾の1桁は検査用数字です)。", f.Status)
-            f.Calc(Nothing, "1234567890a")
-            Assert.Equal("▲個人番号は数字で入力してください。", f.Status)
+            f.AssertRefused("1234567890", "▲個人番号は11桁で入力してください(末尾の1桁は検査用数字です)。",
+                            "1234567890a", "▲個人番号は数字で入力してください。")
         End Using
     End Sub
 
@@ -223,8 +203,7 @@ Public Class CalculationTests
             Assert.Equal("7", f.Calc("マイナンバー(法人番号)", "100000000000"))
             ' 9*1 = 9, remainder 0, 9-0 = 9.
             Assert.Equal("9", f.Calc(Nothing, "000000000009"))
-            f.Calc(Nothing, "12345678901")
-            Assert.Equal("▲法人番号は12桁で入力してください(先頭の1桁は検査用数字です)。", f.Status)
+            f.AssertRefused("12345678901", "▲法人番号は12桁で入力してください(先頭の1桁は検査用数字です)。")
         End Using
     End Sub
 
@@ -245,8 +224,7 @@ Public Class CalculationTests
                 Assert.Equal(c(1), f.Calc("クレジット・カード", c(0)))
                 Assert.Equal(c(2), f.Status)
             Next
-            f.Calc(Nothing, "4111-1111")
-            Assert.Equal("▲数字以外の文字が入力されました。", f.Status)
+            f.AssertRefused("4111-1111", "▲数字以外の文字が入力されました。")
         End Using
     End Sub
 
@@ -259,8 +237,7 @@ Public Class CalculationTests
             Assert.Equal("NG", f.Read("lblResult"))
             f.Calc(Nothing, "04153500000")
             Assert.Equal("-", f.Read("lblResult"))
-            f.Calc(Nothing, "0415")
-            Assert.Equal("▲11桁以上の数字を入力してください。", f.Status)
+            f.AssertRefused("0415", "▲11桁以上の数字を入力してください。")
         End Using
     End Sub
 
@@ -271,8 +248,7 @@ Public Class CalculationTests
             Assert.Equal("OK", f.Read("lblResult"))
             Assert.Equal("1", f.Calc(Nothing, "0001000000000000"))
             Assert.Equal("NG", f.Read("lblResult"))
-            f.Calc(Nothing, "000100000000000")
-            Assert.Equal("▲16桁の数字を入力してください。", f.Status)
+            f.AssertRefused("000100000000000", "▲16桁の数字を入力してください。")
         End Using
     End Sub
 
@@ -281,10 +257,10 @@ Public Class CalculationTests
             ' 1*-1 at position 6, 3*7 = 21 -> 1 at position 8: 0.
             Assert.Equal("0", f.Calc("クレジット・カード(UFJ)", "000001030000000"))
             Assert.Equal("OK", f.Read("lblResult"))
+            ' Positions 1-5 are not read: 3*7 = 21 -> 1, NG.
             Assert.Equal("1", f.Calc(Nothing, "999990030000000"))
             Assert.Equal("NG", f.Read("lblResult"))
-            f.Calc(Nothing, "12345678901234")
-            Assert.Equal("▲15桁以上の数字を入力してください。", f.Status)
+            f.AssertRefused("12345678901234", "▲15桁以上の数字を入力してください。")
         End Using
     End Sub
 

@@ -41,6 +41,14 @@ Friend Class TestForm
         Return Read("lblCD")
     End Function
 
+    ''' <summary>Each code, in the method chosen, shows no check digit and the refusal that follows it.</summary>
+    Public Sub AssertRefused(ByVal ParamArray codeThenStatus As String())
+        For i As Integer = 0 To codeThenStatus.Length - 1 Step 2
+            Assert.Equal("", Calc(Nothing, codeThenStatus(i)))
+            Assert.Equal(codeThenStatus(i + 1), Status)
+        Next
+    End Sub
+
     Public Sub Press(ByVal key As Keys)
         OnKeyDown(New KeyEventArgs(key))
     End Sub
