@@ -100,6 +100,7 @@ Public Class CalculationTests
             Assert.Equal("7", f.Calc("モジュラス10 (FFM証券番号)", "123456789"))
             ' AB -> 50 51: 5051123456 gives 3+5+8+3+4+1+2+5+0+5 = 36, 10-6 = 4.
             Assert.Equal("4", f.Calc(Nothing, "ab123456"))
+            Assert.StartsWith("A->50, B->51" & vbCrLf, f.Read("lblFormula"))
             f.AssertRefused("12345678A", "▲FFMの10桁の証券番号は数字を入力してください。",
                             "1B123456", "▲FFMの9桁の証券番号の1-2桁目は英字を入力してください。",
                             "AB12345X", "▲FFMの9桁の証券番号の3桁目以降は数字で入力してください。",
