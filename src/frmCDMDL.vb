@@ -487,9 +487,9 @@ Public Class frmCDMDL
                             (ZENVEREL_POL_TABLE.IndexOf(Mid$(txtString.Text, 2, 1)) + 50).ToString & _
                             Microsoft.VisualBasic.Right(txtString.Text, 6)
             lblFormula.Text &= Mid$(txtString.Text, 1, 1) & "->" & _
-                        (ZENVEREL_POL_TABLE.IndexOf(Mid$(txtString.Text, 1, 1)) + 50).ToString & ", " & _
+                        Mid$(strString, 1, 2) & ", " & _
                         Mid$(txtString.Text, 2, 1) & "->" & _
-                        (ZENVEREL_POL_TABLE.IndexOf(Mid$(txtString.Text, 2, 1)) + 50).ToString & vbCrLf
+                        Mid$(strString, 3, 2) & vbCrLf
         Else
             strString = txtString.Text
         End If
