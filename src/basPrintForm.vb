@@ -20,15 +20,18 @@ Module basPrintForm
         '     to draw the image onto the page being printed.
 
         memoryImage = CaptureControl(frm)
-        '    print the document
-        With New Drawing.Printing.PrintDocument
-            ' HasMorePages is never set, so exactly one page prints.
-            AddHandler .PrintPage, AddressOf PrintDocument1_PrintPage
-            .Print()
-        End With
-
-        ' Print raises the page events before it returns, so the image is no longer needed here.
-        memoryImage.Dispose()
+        Try
+            '    print the document
+            With New Drawing.Printing.PrintDocument
+                ' HasMorePages is never set, so exactly one page prints.
+                AddHandler .PrintPage, AddressOf PrintDocument1_PrintPage
+                .Print()
+            End With
+        Finally
+            ' Print raises the page events before it returns, so the image is no longer needed
+            ' here, whether or not printing succeeded.
+            memoryImage.Dispose()
+        End Try
 
     End Sub
 
