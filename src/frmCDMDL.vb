@@ -587,13 +587,13 @@ Public Class frmCDMDL
         Next intCount
 
         intAmari = intSouwa Mod 16
-        ' intCD runs from 1 to 16, so Mid$ at intCD+1 stays inside the 20-character table.
-        ' Example: "A1B" gives 16+1+17=34, remainder 2, intCD 14, table character ".", printed as
-        ' A1.B.
+        ' intCD runs from 1 to 16; 16 (remainder 0) gives check character 0, not the start/stop
+        ' letter at position 17. Example: "A1B" gives 16+1+17=34, remainder 2, intCD 14, table
+        ' character ".", printed as A1.B.
         intCD = 16 - intAmari
         lblResult.Text = intCD
 
-        lblCD.Text = Mid$(MDL16_TABLE, intCD + 1, 1)
+        lblCD.Text = Mid$(MDL16_TABLE, (intCD Mod 16) + 1, 1)
         sbrStatus.Text = "NW-7は「" & Microsoft.VisualBasic.Left(txtString.Text, Len(txtString.Text) - 1) & _
             lblCD.Text & _
             Microsoft.VisualBasic.Right(txtString.Text, 1) & "」です。"

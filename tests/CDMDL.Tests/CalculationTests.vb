@@ -144,6 +144,9 @@ Public Class CalculationTests
             ' A=16: 16+1+2+16 = 35, remainder 3, 16-3 = 13 -> "/".
             Assert.Equal("/", f.Calc("モジュラス16", "a12a"))
             Assert.Equal("NW-7は「A12/A」です。", f.Status)
+            ' 16+0+16 = 32, remainder 0, 16-0 = 16 -> check character 0.
+            Assert.Equal("0", f.Calc(Nothing, "A0A"))
+            Assert.Equal("NW-7は「A00A」です。", f.Status)
             f.AssertRefused("123A", "▲モジュラス16の符号にはスタートコード(A/B/C/D)を含めて入力してください。",
                             "A123", "▲モジュラス16の符号にはストップコード(A/B/C/D)を含めて入力してください。",
                             "A1*A", "▲符号にモジュラス16で処理できない文字が入力されています。")
