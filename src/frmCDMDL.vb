@@ -1097,9 +1097,10 @@ Public Class frmCDMDL
 
         lblCD.Text = intCD
         ' With at least 13 characters, characters 12 and 13 are compared as text with the computed
-        ' value; with fewer, "-" is shown.
+        ' value written in two digits (5 as 05, and 101, which is 0 in mod 101, as 00); with
+        ' fewer, "-" is shown.
         If Len(txtString.Text) >= 13 Then
-            If Mid$(txtString.Text, 12, 2) = lblCD.Text Then
+            If Mid$(txtString.Text, 12, 2) = Format(intCD Mod 101, "00") Then
                 lblResult.Text = "OK"
             Else
                 lblResult.Text = "NG"

@@ -239,6 +239,12 @@ Public Class CalculationTests
             Assert.Equal("OK", f.Read("lblResult"))
             f.Calc(Nothing, "0415350000027")
             Assert.Equal("NG", f.Read("lblResult"))
+            ' 176+4*5 = 196, remainder 95, 101-95 = 6, written 06.
+            Assert.Equal("6", f.Calc(Nothing, "0415350040006"))
+            Assert.Equal("OK", f.Read("lblResult"))
+            ' 176+2*7+2*6 = 202, remainder 0, 101-0 = 101, written 00.
+            f.Calc(Nothing, "0415352200000")
+            Assert.Equal("OK", f.Read("lblResult"))
             f.Calc(Nothing, "04153500000")
             Assert.Equal("-", f.Read("lblResult"))
             f.AssertRefused("0415", "▲11桁以上の数字を入力してください。")
