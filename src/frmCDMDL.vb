@@ -308,14 +308,12 @@ Public Class frmCDMDL
                 Exit Sub
             End If
             ' The weight starts at minWeight for the rightmost character and rises by one each
-            ' step leftwards. The first value past the range is maxWeight+1, and subtracting
-            ' maxWeight-1 from it always leaves 2, whatever minWeight is. With 2-9, the ninth
-            ' character from the right gets 10-8=2. Only one wrap is applied, which for 2-9 covers
-            ' the 16 characters txtString allows.
+            ' step leftwards. Past maxWeight it wraps back to minWeight, as often as the length
+            ' needs. With 2-9, the ninth character from the right gets 10-8=2.
             intJousu = sndWeight + minWeight
-            If intJousu > maxWeight Then
-                intJousu = intJousu - (maxWeight - 1)
-            End If
+            Do While intJousu > maxWeight
+                intJousu = intJousu - (maxWeight - minWeight + 1)
+            Loop
             intSeki = intNum * intJousu
 
             strMdl11Seki &= "(" & intNum & "*" & intJousu & ")+"
