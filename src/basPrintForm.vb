@@ -5,7 +5,7 @@ Module basPrintForm
     ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, _
     ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
 
-    Public Const SRCCOPY As Integer = 13369376 ' (&HCC0020)
+    Public Const SRCCOPY As Integer = &HCC0020
 
     ''' <summary>
     ''' Shared with the PrintPage handler, which reads it; after PrintForm returns it still refers
