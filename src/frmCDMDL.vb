@@ -1137,9 +1137,9 @@ Public Class frmCDMDL
             ' Both digits of each product are added; a product is at most 27, so it never has more
             ' than two digits. Example: 1, then fourteen zeros, then 9 gives 1+9=10, remainder 0,
             ' OK.
-            SeisuuKousuu = intSeki Mod 10
-            amari = intSeki \ 10
-            intSouwa = intSouwa + (SeisuuKousuu) + (amari)
+            amari = intSeki Mod 10
+            SeisuuKousuu = intSeki \ 10
+            intSouwa = intSouwa + SeisuuKousuu + amari
             strYoumeSeki &= "(" & intNum & "*" & intJousu & ")"
             strYoumeSouwa &= Format(intSeki, "00")
             strYoumeKarisan &= "(" & Microsoft.VisualBasic.Left(Format(intSeki, "00"), 1) & "+" & Microsoft.VisualBasic.Right(Format(intSeki, "00"), 1) & ")"
