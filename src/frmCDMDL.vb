@@ -1167,7 +1167,7 @@ Public Class frmCDMDL
 
     Private Sub McCard()
         Dim intCounter As Integer, amari As Integer
-        Dim strYoumeSeki As String, strYoumeSouwa As String, strMacardJukou3 As String
+        Dim strMacardSeki As String, strMacardSouwa As String, strMacardJukou3 As String
 
         txtString.Text = Trim(StrConv(txtString.Text, vbUpperCase))
         If Len(txtString.Text) < 15 Then
@@ -1197,15 +1197,15 @@ Public Class frmCDMDL
             ' Example: 3 and 1 at positions 6 and 7 with zeros after give -3+3=0, which is OK.
             amari = intSeki Mod 10
             intSouwa = intSouwa + amari
-            strYoumeSeki &= "(" & intNum & "*" & intJousu & ")"
+            strMacardSeki &= "(" & intNum & "*" & intJousu & ")"
             strMacardJukou3 &= "(" & intSeki & ")"
-            strYoumeSouwa &= "(" & amari & ")"
+            strMacardSouwa &= "(" & amari & ")"
             If intCounter < 15 Then
-                strYoumeSeki &= ","
+                strMacardSeki &= ","
                 strMacardJukou3 &= ","
-                strYoumeSouwa &= "+"
+                strMacardSouwa &= "+"
             Else
-                strYoumeSouwa &= "=" & intSouwa
+                strMacardSouwa &= "=" & intSouwa
             End If
         Next intCounter
 
@@ -1218,7 +1218,7 @@ Public Class frmCDMDL
             lblResult.Text = "NG"
         End If
 
-        lblFormula.Text = strYoumeSeki & vbCrLf & strMacardJukou3 & vbCrLf & strYoumeSouwa & vbCrLf & _
+        lblFormula.Text = strMacardSeki & vbCrLf & strMacardJukou3 & vbCrLf & strMacardSouwa & vbCrLf & _
             intSouwa & "/10=" & intShou & " R" & intAmari
         sbrStatus.Text = String.Empty
     End Sub
