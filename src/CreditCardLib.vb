@@ -46,7 +46,7 @@ Public Class CreditCardLib
         NumDigits = Len(CardNumber)
 
         ' initialize the card type
-        CardType = 0
+        CardType = eCreditCardType.Invalid
 
         ' determine the card type based on card prefix
         Select Case Left(CardNumber, 1)
